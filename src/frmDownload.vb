@@ -299,7 +299,7 @@ Public Class frmDownload
 
             ' If the count query returns nothing, count stays 0, which ProgressCounter handles.
             If Not ds Is Nothing AndAlso ds.Rows.Count > 0 Then
-                count = CType(ds(0)(0), Integer)
+                count = CType(ds.Rows(0)(0), Integer)
             End If
 
             Dim progressCount As New ProgressCounter(count)

@@ -425,6 +425,11 @@ Public Class frmMain
             ExceptionHandler.Handle(ex)
         End Try
     End Sub
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Dim xtr As New Extractor(CType(e.Argument, ExtractionParameters), AddressOf CancellationPending)
+        AddHandler xtr.Progress, AddressOf BackgroundWorker1.ReportProgress
+        xtr.Extract()
+    End Sub
     Public Delegate Function dgCancellationPending() As Boolean
     Private Function CancellationPending() As Boolean
         Return BackgroundWorker1.CancellationPending
