@@ -370,8 +370,8 @@ Public Class frmMain
             End If
         End Sub
         ''' <summary>
-        ''' Counts runs of equal short names in list order. The count restarts at 0 on each new key
-        ''' and rises by one on each repeat, so a run of three equal keys yields 2. Equal keys count
+        ''' Counts runs of equal short names in list order and returns the longest, so a run of
+        ''' three equal keys yields 3, and a list with no repeats 1. Equal keys count
         ''' together only when adjacent, which leans on the ORDER BY in LoadGameList. Results are
         ''' cached per letter count.
         ''' </summary>
@@ -388,11 +388,10 @@ Public Class frmMain
                     If Not sCurrent = sShort Then
                         iC = 0
                         sCurrent = sShort
-                    Else
-                        iC = iC + 1
-                        If iC > iMin Then
-                            iMin = iC
-                        End If
+                    End If
+                    iC = iC + 1
+                    If iC > iMin Then
+                        iMin = iC
                     End If
                 Next
                 m_iMinima(numberOfLetters) = iMin
