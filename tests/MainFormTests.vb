@@ -1,0 +1,102 @@
+''' <summary>
+''' The database jobs of frmMain, run through the form: finding the collection on start, refusing a
+''' wrong database, the free-hand figures and extraction in each layout.
+''' </summary>
+Public Class MainFormTests
+
+    <Fact>
+    Public Sub FindsTheInstalledCollectionOnStart()
+        Using c As New Collection()
+            Dim mdb As String = c.Install("games.mdb")
+            Ui.Run(Sub()
+                       Using form As New frmMain()
+                           form.Show()
+                           Assert.Equal(mdb, form.txtMDB.Text)
+                           Assert.Equal(c.Games, form.txtGamesPath.Text)
+                           Assert.True(form.btnDownload.Enabled)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("nogames.mdb", True)>
+    <InlineData("empty.mdb", False)>
+    Public Sub RefusesADatabaseWithoutGames(ByVal database As String, ByVal showsError As Boolean)
+        Using c As New Collection()
+            c.Install(database)
+            Ui.Run(Sub()
+                       Using form As New frmMain()
+                           form.txtMDB.Text = "before.mdb"
+                           form.txtDestination.Text = c.Destination
+                           form.Show()
+                           Assert.Equal(showsError, form.ErrorProvider1.GetError(form.txtMDB).Length > 0)
+                           Assert.Equal("before.mdb", form.txtMDB.Text)
+                           Assert.False(form.btnStart.Enabled)
+                           Assert.False(form.btnDownload.Enabled)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreeHandShowsTheLargestGroupOfGamesThatShareTheirFirstLetters()
+        Using c As New Collection()
+            c.Install("games.mdb")
+            Ui.Run(Sub()
+                       Using form As New frmMain()
+                           form.txtDestination.Text = c.Destination
+                           form.Show()
+                           ' ARChon, ARChon II: Adept share three letters.
+                           form.rdbFreeHand.Checked = True
+                           Assert.Equal("2", form.txtBiggest.Text)
+                           Assert.Equal(2D, form.nudMin.Value)
+                           ' ARchon, ARchon II: Adept and ARkanoid share two.
+                           form.nudLetters.Value = 2
+                           Assert.Equal("3", form.txtBiggest.Text)
+                           Assert.Equal(3D, form.nudMin.Value)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Every layout leaves out the .nfo entries and the missing Zaxxon, and copies Elite.d64 whole.
+    ''' </summary>
+    <Theory>
+    <InlineData("rbnNoSubs", "Archon II_ Adept/Archon_II.prg|Archon/Archon.prg|Arkanoid/Arkanoid.prg|Boulder Dash/Boulder_Dash.prg|Bruce Lee/Bruce_Lee.prg|Elite/Elite.d64|Who Dares Wins_/Who_Dares_Wins.prg|_Allo _Allo!/Allo_Allo.prg")>
+    <InlineData("rbnOriginal", "0/_Allo _Allo!/Allo_Allo.prg|a1/Archon II_ Adept/Archon_II.prg|a1/Archon/Archon.prg|a2/Arkanoid/Arkanoid.prg|b1/Boulder Dash/Boulder_Dash.prg|b1/Bruce Lee/Bruce_Lee.prg|e/Elite/Elite.d64|w/Who Dares Wins_/Who_Dares_Wins.prg")>
+    <InlineData("rdbFreeHand", "ARC/Archon II_ Adept/Archon_II.prg|ARC/Archon/Archon.prg|ARK - BOU/Arkanoid/Arkanoid.prg|ARK - BOU/Boulder Dash/Boulder_Dash.prg|BRU - ELI/Bruce Lee/Bruce_Lee.prg|BRU - ELI/Elite/Elite.d64|WHO - ZAX/Who Dares Wins_/Who_Dares_Wins.prg|_AL/_Allo _Allo!/Allo_Allo.prg")>
+    Public Sub ExtractsTheCollectionInEachLayout(ByVal layout As String, ByVal expected As String)
+        Using c As New Collection()
+            c.Install("games.mdb")
+            Ui.Run(Sub()
+                       Using form As New frmMain()
+                           form.txtDestination.Text = c.Destination
+                           form.Show()
+                           DirectCast(form.gbxDestinationOptions.Controls(layout), RadioButton).Checked = True
+                           ' Three letters; groups grow while they hold fewer than three games.
+                           form.nudMin.Value = 3
+                           form.btnStart.PerformClick()
+                           Assert.Equal("&Stop", form.btnStart.Text)
+                           Ui.PumpUntil(Function() form.btnStart.Text = "&Start Extraction")
+                       End Using
+                   End Sub)
+            Assert.Equal(expected.Split("|"c), Collection.FilesUnder(c.Destination))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StopsBeforeExtractingAnything()
+        Using c As New Collection()
+            Dim params As New ExtractionParameters With {.GBdb = Collection.Data("games.mdb"), .GbGamesPath = c.Games,
+                .DestinationPath = c.Destination, .ExtractionType = ExtractionParameters.ExtractionType_Enum.NoSubs}
+            Dim extractor As New Extractor(params, Function() True)
+            Dim messages As New List(Of String)
+            AddHandler extractor.Progress, Sub(percentage, message) messages.Add(message)
+            extractor.Extract()
+            Assert.Equal({"User cancel."}, messages)
+            Assert.Empty(Collection.FilesUnder(c.Destination))
+        End Using
+    End Sub
+End Class
