@@ -282,9 +282,11 @@ Public Class frmDownload
         With rtbProgress
             Dim idx As Integer = .TextLength
             addText(text)
-            ' Colours the line just appended, including its newline, in red.
+            ' Colours the line just appended in red, then sets the colour back for what follows.
             .Select(idx, .TextLength - idx)
             .SelectionColor = Color.Red
+            .Select(.TextLength, 0)
+            .SelectionColor = .ForeColor
         End With
     End Sub
 

@@ -52,6 +52,11 @@ Public Class DownloadTests
                            form.btnStart.PerformClick()
                            Ui.PumpUntil(Function() form.btnStart.Text = "Start download")
                            log = form.rtbProgress.Text
+                           ' The failure is logged in red, and what follows it is not.
+                           form.rtbProgress.Select(log.IndexOf("z/Zaxxon.zip"), 1)
+                           Assert.Equal(Drawing.Color.Red, form.rtbProgress.SelectionColor)
+                           form.rtbProgress.Select(log.LastIndexOf("Done."), 1)
+                           Assert.NotEqual(Drawing.Color.Red, form.rtbProgress.SelectionColor)
                        End Using
                    End Sub)
             Assert.Equal(Collection.FilesUnder(c.Games), Collection.FilesUnder(c.Destination).Where(Function(f) f <> "z/Zaxxon.zip"))
