@@ -31,7 +31,7 @@ Public Class Collection
     End Function
 
     ''' <summary>Root\V\V.mdb, Root\V\Paths.ini and the registry keys that point at them.</summary>
-    Public Function Install(ByVal database As String) As String
+    Public Sub Install(ByVal database As String)
         Dim version As String = Path.Combine(Root, "V")
         Directory.CreateDirectory(version)
         File.Copy(Data(database), Path.Combine(version, "V.mdb"))
@@ -42,8 +42,7 @@ Public Class Collection
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\GB64\GameBase\GameBase\V\BrowsePaths")
             key.SetValue("", Root)
         End Using
-        Return Path.Combine(version, "V.mdb")
-    End Function
+    End Sub
 
     ''' <summary>The files under a folder, relative to it, with forward slashes, sorted.</summary>
     Public Shared Function FilesUnder(ByVal folder As String) As String()

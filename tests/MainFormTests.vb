@@ -4,60 +4,59 @@
 ''' </summary>
 Public Class MainFormTests
 
-    <Fact>
-    Public Sub FindsTheInstalledCollectionOnStart()
+    ''' <summary>
+    ''' Installs the collection with the given database and runs the steps on a new frmMain whose
+    ''' destination is set; the steps show it.
+    ''' </summary>
+    Private Shared Sub WithMainForm(ByVal database As String, ByVal steps As Action(Of frmMain, Collection))
         Using c As New Collection()
-            Dim mdb As String = c.Install("games.mdb")
+            c.Install(database)
             Ui.Run(Sub()
                        Using form As New frmMain()
-                           form.Show()
-                           Assert.Equal(mdb, form.txtMDB.Text)
-                           Assert.Equal(c.Games, form.txtGamesPath.Text)
-                           Assert.True(form.btnDownload.Enabled)
+                           form.txtDestination.Text = c.Destination
+                           steps(form, c)
                        End Using
                    End Sub)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub FindsTheInstalledCollectionOnStart()
+        WithMainForm("games.mdb", Sub(form, c)
+                                      form.Show()
+                                      Assert.Equal(Path.Combine(c.Root, "V", "V.mdb"), form.txtMDB.Text)
+                                      Assert.Equal(c.Games, form.txtGamesPath.Text)
+                                      Assert.True(form.btnDownload.Enabled)
+                                  End Sub)
     End Sub
 
     <Theory>
     <InlineData("nogames.mdb", True)>
     <InlineData("empty.mdb", False)>
     Public Sub RefusesADatabaseWithoutGames(ByVal database As String, ByVal showsError As Boolean)
-        Using c As New Collection()
-            c.Install(database)
-            Ui.Run(Sub()
-                       Using form As New frmMain()
-                           form.txtMDB.Text = "before.mdb"
-                           form.txtDestination.Text = c.Destination
-                           form.Show()
-                           Assert.Equal(showsError, form.ErrorProvider1.GetError(form.txtMDB).Length > 0)
-                           Assert.Equal("before.mdb", form.txtMDB.Text)
-                           Assert.False(form.btnStart.Enabled)
-                           Assert.False(form.btnDownload.Enabled)
-                       End Using
-                   End Sub)
-        End Using
+        WithMainForm(database, Sub(form, c)
+                                   form.txtMDB.Text = "before.mdb"
+                                   form.Show()
+                                   Assert.Equal(showsError, form.ErrorProvider1.GetError(form.txtMDB).Length > 0)
+                                   Assert.Equal("before.mdb", form.txtMDB.Text)
+                                   Assert.False(form.btnStart.Enabled)
+                                   Assert.False(form.btnDownload.Enabled)
+                               End Sub)
     End Sub
 
     <Fact>
     Public Sub FreeHandShowsTheLargestGroupOfGamesThatShareTheirFirstLetters()
-        Using c As New Collection()
-            c.Install("games.mdb")
-            Ui.Run(Sub()
-                       Using form As New frmMain()
-                           form.txtDestination.Text = c.Destination
-                           form.Show()
-                           ' ARChon, ARChon II: Adept share three letters.
-                           form.rdbFreeHand.Checked = True
-                           Assert.Equal("2", form.txtBiggest.Text)
-                           Assert.Equal(2D, form.nudMin.Value)
-                           ' ARchon, ARchon II: Adept and ARkanoid share two.
-                           form.nudLetters.Value = 2
-                           Assert.Equal("3", form.txtBiggest.Text)
-                           Assert.Equal(3D, form.nudMin.Value)
-                       End Using
-                   End Sub)
-        End Using
+        WithMainForm("games.mdb", Sub(form, c)
+                                      form.Show()
+                                      ' ARChon, ARChon II: Adept share three letters.
+                                      form.rdbFreeHand.Checked = True
+                                      Assert.Equal("2", form.txtBiggest.Text)
+                                      Assert.Equal(2D, form.nudMin.Value)
+                                      ' ARchon, ARchon II: Adept and ARkanoid share two.
+                                      form.nudLetters.Value = 2
+                                      Assert.Equal("3", form.txtBiggest.Text)
+                                      Assert.Equal(3D, form.nudMin.Value)
+                                  End Sub)
     End Sub
 
     ''' <summary>
@@ -68,22 +67,16 @@ Public Class MainFormTests
     <InlineData("rbnOriginal", "0/_Allo _Allo!/Allo_Allo.prg|a1/Archon II_ Adept/Archon_II.prg|a1/Archon/Archon.prg|a2/Arkanoid/Arkanoid.prg|b1/Boulder Dash/Boulder_Dash.prg|b1/Bruce Lee/Bruce_Lee.prg|e/Elite/Elite.d64|w/Who Dares Wins_/Who_Dares_Wins.prg")>
     <InlineData("rdbFreeHand", "ARC/Archon II_ Adept/Archon_II.prg|ARC/Archon/Archon.prg|ARK - BOU/Arkanoid/Arkanoid.prg|ARK - BOU/Boulder Dash/Boulder_Dash.prg|BRU - ELI/Bruce Lee/Bruce_Lee.prg|BRU - ELI/Elite/Elite.d64|WHO - ZAX/Who Dares Wins_/Who_Dares_Wins.prg|_AL/_Allo _Allo!/Allo_Allo.prg")>
     Public Sub ExtractsTheCollectionInEachLayout(ByVal layout As String, ByVal expected As String)
-        Using c As New Collection()
-            c.Install("games.mdb")
-            Ui.Run(Sub()
-                       Using form As New frmMain()
-                           form.txtDestination.Text = c.Destination
-                           form.Show()
-                           DirectCast(form.gbxDestinationOptions.Controls(layout), RadioButton).Checked = True
-                           ' Three letters; groups grow while they hold fewer than three games.
-                           form.nudMin.Value = 3
-                           form.btnStart.PerformClick()
-                           Assert.Equal("&Stop", form.btnStart.Text)
-                           Ui.PumpUntil(Function() form.btnStart.Text = "&Start Extraction")
-                       End Using
-                   End Sub)
-            Assert.Equal(expected.Split("|"c), Collection.FilesUnder(c.Destination))
-        End Using
+        WithMainForm("games.mdb", Sub(form, c)
+                                      form.Show()
+                                      DirectCast(form.gbxDestinationOptions.Controls(layout), RadioButton).Checked = True
+                                      ' Three letters; groups grow while they hold fewer than three games.
+                                      form.nudMin.Value = 3
+                                      form.btnStart.PerformClick()
+                                      Assert.Equal("&Stop", form.btnStart.Text)
+                                      Ui.PumpUntil(Function() form.btnStart.Text = "&Start Extraction")
+                                      Assert.Equal(expected.Split("|"c), Collection.FilesUnder(c.Destination))
+                                  End Sub)
     End Sub
 
     <Fact>
