@@ -304,6 +304,8 @@ Public Class frmMain
         If m_bValidGbDb Then
             txtMDB.Text = fileName
             ErrorProvider1.SetError(txtMDB, "")
+            ' The free-hand figures are computed anew from the database now shown.
+            m_rCalculator = Nothing
         End If
     End Sub
 #End Region
@@ -332,8 +334,8 @@ Public Class frmMain
 #Region "Setting Numeric Up Down Maximum"
     Private m_rCalculator As Calculator
     ''' <summary>
-    ''' The calculator is built from txtMDB.Text on first use and kept for the form's lifetime, so
-    ''' picking another database later still uses the first game list.
+    ''' The calculator is built from txtMDB.Text on first use and kept until ValidateMdb takes
+    ''' another database.
     ''' </summary>
     Private Sub SetNudMaximum()
         If m_rCalculator Is Nothing Then

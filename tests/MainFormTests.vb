@@ -56,6 +56,13 @@ Public Class MainFormTests
                                       form.nudLetters.Value = 2
                                       Assert.Equal("3", form.txtBiggest.Text)
                                       Assert.Equal(3D, form.nudMin.Value)
+                                      ' Another database, taken as Browse takes it: GAuntlet, GAuntlet II, GAuntlet III
+                                      ' and GAlaxian share two letters.
+                                      form.rbnNoSubs.Checked = True
+                                      GetType(frmMain).GetMethod("ValidateMdb", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                          Invoke(form, {Collection.Data("gauntlet.mdb")})
+                                      form.rdbFreeHand.Checked = True
+                                      Assert.Equal("4", form.txtBiggest.Text)
                                   End Sub)
     End Sub
 
