@@ -174,8 +174,9 @@ Public Class Extractor
         Next
       End Using
     Else
-      ' Non-zip files are copied whole; File.Copy throws if the file already exists there.
-      File.Copy(zipPath, Path.Combine(destination, Path.GetFileName(zipPath)))
+      ' Non-zip files are copied whole; one already on the card is kept, as zip entries are.
+      Dim target As String = Path.Combine(destination, Path.GetFileName(zipPath))
+      If Not File.Exists(target) Then File.Copy(zipPath, target)
     End If
   End Sub
 End Class

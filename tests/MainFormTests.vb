@@ -99,4 +99,21 @@ Public Class MainFormTests
             Assert.Empty(Collection.FilesUnder(c.Destination))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ExtractingAgainKeepsWhatIsOnTheCardAndAddsWhatIsMissing()
+        Using c As New Collection()
+            Dim params As New ExtractionParameters With {.GBdb = Collection.Data("games.mdb"), .GbGamesPath = c.Games,
+                .DestinationPath = c.Destination, .ExtractionType = ExtractionParameters.ExtractionType_Enum.NoSubs}
+            Call New Extractor(params, Function() False).Extract()
+            Dim extracted As String() = Collection.FilesUnder(c.Destination)
+            ' Who Dares Wins sorts after Elite.d64, the game that is not a zip.
+            Directory.Delete(Path.Combine(c.Destination, "Who Dares Wins_"), True)
+            File.WriteAllText(Path.Combine(c.Destination, "Archon", "Archon.prg"), "changed")
+            Call New Extractor(params, Function() False).Extract()
+            Assert.Equal(extracted, Collection.FilesUnder(c.Destination))
+            Assert.Equal("changed", File.ReadAllText(Path.Combine(c.Destination, "Archon", "Archon.prg")))
+            Assert.Equal("disk", File.ReadAllText(Path.Combine(c.Destination, "Elite", "Elite.d64")))
+        End Using
+    End Sub
 End Class
