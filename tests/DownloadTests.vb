@@ -83,4 +83,23 @@ Public Class DownloadTests
                    End Using
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub StopCancelsBeforeTheFirstFile()
+        Using c As New Collection()
+            Ui.Run(Sub()
+                       Using form As New frmDownload(Collection.Data("games.mdb"), c.Destination)
+                           form.Show()
+                           ' Start, then Stop at once.
+                           form.btnStart.PerformClick()
+                           form.btnStart.PerformClick()
+                           Ui.PumpUntil(Function() form.btnStart.Text = "Start download")
+                           Assert.True(form.btnStart.Enabled)
+                           Assert.Contains("User cancel", form.rtbProgress.Text)
+                           Assert.EndsWith("Done.", form.rtbProgress.Text.TrimEnd())
+                       End Using
+                   End Sub)
+            Assert.Empty(Collection.FilesUnder(c.Destination))
+        End Using
+    End Sub
 End Class
