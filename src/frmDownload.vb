@@ -239,14 +239,16 @@ Public Class frmDownload
                 Throw e.Error
             End If
             addText("Done.")
+
+        Catch ex As Exception
+            ExceptionHandler.Handle(ex)
+        Finally
+            ' The controls come back after a failed run too, so it can be started again.
             EnableControls(True)
             ' EnableControls resets the button text but not its Enabled state, which was cleared
             ' when stop was pressed.
             btnStart.Enabled = True
             Me.Cursor = System.Windows.Forms.Cursors.Default
-
-        Catch ex As Exception
-            ExceptionHandler.Handle(ex)
         End Try
 
     End Sub

@@ -102,4 +102,31 @@ Public Class DownloadTests
             Assert.Empty(Collection.FilesUnder(c.Destination))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AFailedRunShowsTheErrorAndCanBeStartedAgain()
+        Using c As New Collection()
+            Ui.Run(Sub()
+                       ' No database there, so the worker fails at once.
+                       Using form As New frmDownload(Path.Combine(c.Root, "V.mdb"), c.Destination), timer As New Windows.Forms.Timer With {.Interval = 50}
+                           Dim caption As String = Nothing
+                           ' The error box is modal: the timer closes it from inside its message loop.
+                           AddHandler timer.Tick, Sub()
+                                                      For Each box As Form In Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot form).ToArray()
+                                                          caption = box.Text
+                                                          box.Close()
+                                                      Next
+                                                  End Sub
+                           timer.Start()
+                           form.Show()
+                           form.btnStart.PerformClick()
+                           Ui.PumpUntil(Function() caption IsNot Nothing)
+                           Assert.Equal("GB-2-SD", caption)
+                           Assert.Equal("Start download", form.btnStart.Text)
+                           Assert.True(form.btnStart.Enabled AndAlso form.btnClose.Enabled AndAlso form.txtURL.Enabled)
+                           Assert.Equal(Cursors.Default, form.Cursor)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
 End Class
