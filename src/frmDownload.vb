@@ -8,6 +8,10 @@ Public Class frmDownload
     Private m_sDbName As String
     Private Const STOP_BTN_TEXT As String = "Stop"
     Private m_iRowCount As Integer
+    ' Copied from the controls when a run starts, because the worker must not read controls.
+    Private m_sSourceUrl As String
+    Private m_sGamesPath As String
+    Private m_bOverwrite As Boolean
 
     ''' <summary>
     ''' Turns a row count into percent steps so the worker reports only when the bar would visibly
@@ -141,6 +145,9 @@ Public Class frmDownload
                     EnableControls(False)
                     Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                     rtbProgress.Clear()
+                    m_sSourceUrl = txtURL.Text
+                    m_sGamesPath = txtGamesPath.Text
+                    m_bOverwrite = rbnOverwrite.Checked
                     BackgroundWorker1.RunWorkerAsync(m_sDbName)
                 End If
             End If
@@ -309,7 +316,7 @@ Public Class frmDownload
             Dim progressCount As New ProgressCounter(count)
 
             ' Resolve source path.
-            Dim sourcePath As String = txtURL.Text
+            Dim sourcePath As String = m_sSourceUrl
             ' The trailing slash is stripped because the URL is built as "{0}/{1}"; for example,
             ' ".../games/" with "a\b.zip" gives ".../games/a/b.zip".
             If sourcePath.Chars(sourcePath.Length - 1) = "/"c Then
@@ -344,20 +351,20 @@ Public Class frmDownload
                     End With
 
                     ' Resolve sub dir if needed.
-                    Dim pathname As String = IO.Path.Combine(txtGamesPath.Text, _
+                    Dim pathname As String = IO.Path.Combine(m_sGamesPath, _
                                                                   IO.Path.GetDirectoryName(dr.Item(0).ToString()))
                     If Not IO.Directory.Exists(pathname) Then
                         IO.Directory.CreateDirectory(pathname)
                     End If
 
                     ' Build destination filename.
-                    Dim destFilename As String = IO.Path.Combine(txtGamesPath.Text, _
+                    Dim destFilename As String = IO.Path.Combine(m_sGamesPath, _
                                                                  dr.Item(0).ToString())
                     ' Check if file already exists.
                     Try
                         ' Merge mode skips files already on disk, and skipped files are not
                         ' logged.
-                        If rbnOverwrite.Checked OrElse _
+                        If m_bOverwrite OrElse _
                            Not IO.File.Exists(destFilename) Then
 
                             wc.DownloadFile(String.Format("{0}/{1}", sourcePath, _
