@@ -329,58 +329,59 @@ Public Class frmDownload
             If Not ds Is Nothing Then
 
                 ' Copy files.
-                Dim wc As New WebClient
+                Using wc As New WebClient
 
-                For Each dr As DataRow In ds.Rows
+                    For Each dr As DataRow In ds.Rows
 
-                    ' Check for worker cancel.
-                    With BackgroundWorker1
-                        ' The counter is incremented before the cancel check, so the reported
-                        ' percentage includes the row that is skipped on cancel.
-                        progressCount.Increment()
+                        ' Check for worker cancel.
+                        With BackgroundWorker1
+                            ' The counter is incremented before the cancel check, so the reported
+                            ' percentage includes the row that is skipped on cancel.
+                            progressCount.Increment()
 
-                        If .CancellationPending Then
-                            .ReportProgress(progressCount.ProgressPercentage(), "User cancel")
-                            Exit For
+                            If .CancellationPending Then
+                                .ReportProgress(progressCount.ProgressPercentage(), "User cancel")
+                                Exit For
+                            End If
+
+                            If progressCount.NewPercentage Then
+                                .ReportProgress(progressCount.ProgressPercentage())
+                            End If
+
+                        End With
+
+                        ' Resolve sub dir if needed.
+                        Dim pathname As String = IO.Path.Combine(m_sGamesPath, _
+                                                                      IO.Path.GetDirectoryName(dr.Item(0).ToString()))
+                        If Not IO.Directory.Exists(pathname) Then
+                            IO.Directory.CreateDirectory(pathname)
                         End If
 
-                        If progressCount.NewPercentage Then
-                            .ReportProgress(progressCount.ProgressPercentage())
-                        End If
+                        ' Build destination filename.
+                        Dim destFilename As String = IO.Path.Combine(m_sGamesPath, _
+                                                                     dr.Item(0).ToString())
+                        ' Check if file already exists.
+                        Try
+                            ' Merge mode skips files already on disk, and skipped files are not
+                            ' logged.
+                            If m_bOverwrite OrElse _
+                               Not IO.File.Exists(destFilename) Then
 
-                    End With
+                                wc.DownloadFile(String.Format("{0}/{1}", sourcePath, _
+                                                              dr.Item(0).ToString().Replace("\"c, "/")), _
+                                                destFilename)
 
-                    ' Resolve sub dir if needed.
-                    Dim pathname As String = IO.Path.Combine(m_sGamesPath, _
-                                                                  IO.Path.GetDirectoryName(dr.Item(0).ToString()))
-                    If Not IO.Directory.Exists(pathname) Then
-                        IO.Directory.CreateDirectory(pathname)
-                    End If
+                                BackgroundWorker1.ReportProgress(progressCount.ProgressPercentage(), destFilename)
+                            End If
+                        Catch ex As Exception
+                            ' A failed file is logged and the loop carries on with the next one; it
+                            ' does not stop the download.
+                            BackgroundWorker1.ReportProgress(progressCount.ProgressPercentage(), New DownloadError() With {.fileName = dr.Item(0).ToString().Replace("\"c, "/"), _
+                                                                                                                           .ex = ex})
+                        End Try
 
-                    ' Build destination filename.
-                    Dim destFilename As String = IO.Path.Combine(m_sGamesPath, _
-                                                                 dr.Item(0).ToString())
-                    ' Check if file already exists.
-                    Try
-                        ' Merge mode skips files already on disk, and skipped files are not
-                        ' logged.
-                        If m_bOverwrite OrElse _
-                           Not IO.File.Exists(destFilename) Then
-
-                            wc.DownloadFile(String.Format("{0}/{1}", sourcePath, _
-                                                          dr.Item(0).ToString().Replace("\"c, "/")), _
-                                            destFilename)
-
-                            BackgroundWorker1.ReportProgress(progressCount.ProgressPercentage(), destFilename)
-                        End If
-                    Catch ex As Exception
-                        ' A failed file is logged and the loop carries on with the next one; it
-                        ' does not stop the download.
-                        BackgroundWorker1.ReportProgress(0, New DownloadError() With {.fileName = dr.Item(0).ToString().Replace("\"c, "/"), _
-                                                                                      .ex = ex})
-                    End Try
-
-                Next
+                    Next
+                End Using
 
             End If
         End Using
