@@ -52,7 +52,7 @@ Public Class Extractor
     For Each Game As System.Data.DataRow In m_rGames.Rows
       idx += 1
       If m_dgfCancellationPending.Invoke() Then
-        RaiseEvent Progress(100 * idx \ m_rGames.Rows.Count, Game(1).ToString())
+        RaiseEvent Progress(100 * idx \ m_rGames.Rows.Count, "User cancel.")
         Exit Sub
       End If
       RaiseEvent Progress(100 * idx \ m_rGames.Rows.Count, Game(1).ToString())

@@ -279,15 +279,16 @@ Public Class frmMain
     Private Sub ValidateMdb(ByVal fileName As String)
         If Not fileName Is Nothing AndAlso fileName.Length > 0 AndAlso File.Exists(fileName) Then
             Try
-                Dim dbConn As New DaoDB_ADO(fileName)
-                Dim dtC As DataTable
-                Try
-                    dtC = dbConn.ExecuteQuery("SELECT TOP 1 [Name], [Filename] FROM [Games];")
-                    m_bValidGbDb = Not dtC Is Nothing AndAlso dtC.Rows.Count > 0
-                Catch ex As Exception
-                    m_bValidGbDb = False
-                    ErrorProvider1.SetError(txtMDB, ex.Message)
-                End Try
+                Using dbConn As New DaoDB_ADO(fileName)
+                    Dim dtC As DataTable
+                    Try
+                        dtC = dbConn.ExecuteQuery("SELECT TOP 1 [Name], [Filename] FROM [Games];")
+                        m_bValidGbDb = Not dtC Is Nothing AndAlso dtC.Rows.Count > 0
+                    Catch ex As Exception
+                        m_bValidGbDb = False
+                        ErrorProvider1.SetError(txtMDB, ex.Message)
+                    End Try
+                End Using
             Catch ex As Exception
                 ' Only an ArgumentException from opening is shown on the field. Anything else goes
                 ' to the caller's handler.
@@ -462,8 +463,9 @@ Public Class frmMain
     Private Sub DumpZipsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DumpZipsToolStripMenuItem.Click
 
         Dim swri As StreamWriter = Nothing
+        Dim sqlcnn As SqlConnection = Nothing
         Try
-            Dim sqlcnn As New SqlConnection("Server=.;Database=C64_Games;Integrated Security=SSPI;")
+            sqlcnn = New SqlConnection("Server=.;Database=C64_Games;Integrated Security=SSPI;")
             sqlcnn.Open()
             Dim sqlcmd As New SqlCommand("SELECT * FROM GameBaseGames", sqlcnn)
             Dim da As New SqlDataAdapter(sqlcmd)
@@ -490,6 +492,9 @@ Public Class frmMain
         Finally
             If Not swri Is Nothing Then
                 swri.Close()
+            End If
+            If Not sqlcnn Is Nothing Then
+                sqlcnn.Close()
             End If
         End Try
 
